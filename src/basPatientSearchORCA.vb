@@ -3,6 +3,10 @@
 ''' controls.
 ''' </summary>
 Module basPatientSearchORCA
+    ''' <summary>
+    ''' 患者検索で選択された患者番号（選択なしは空白）
+    ''' </summary>
+    Public strNowORCAkanjyaCode As String = ""
     Public objORCAPatientCode As TextBox
     Public objORCAPatientName, objORCAPatientKana, objORCAPatientSex, objORCAPatientBirthday As TextBox
     ''' <summary>

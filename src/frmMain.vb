@@ -278,6 +278,9 @@ Public Class frmMain
             'ORCA情報取得
             intResult = Get_Sys_ORCA2()
 
+            'オプション取得
+            intResult = Get_Sys()
+
             If intUserComplet = 0 Then Text = Text & " - 試用中"
 
             'マニュアル参照ボタン
@@ -312,6 +315,11 @@ Public Class frmMain
 
         End Try
 
+    End Sub
+
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        'フォーム位置保存
+        FormPos_Save(Me)
     End Sub
 
     Private Sub mnuFileEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileEnd.Click

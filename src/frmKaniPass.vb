@@ -40,7 +40,7 @@ Public Class frmKaniPass
         If lngNoPassEnd > 0 Then
             strPassMsg = "試用期間は残り " & lngNoPassEnd & " 日です。"
         Else
-            strPassMsg = "試用期間が終了しました。パスワードを登録して下さい。"
+            strPassMsg = "試用期間が終了しました。"
         End If
         Me.lblMsg.Text = strPassMsg
         Me.cmdTrial.Enabled = (lngNoPassEnd > 0)

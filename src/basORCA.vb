@@ -108,23 +108,22 @@ Module basORCA
         Dim intRet As Integer = -1
 
         Try
+            '検索は NpgsqlConn、更新は NpgsqlConn2 で実行する
+            Dim objCmd As NpgsqlCommand = If(intMode = 1, NpgsqlCmd, NpgsqlCmd2)
+            objCmd.Connection = If(intMode = 1, NpgsqlConn, NpgsqlConn2)
+            objCmd.CommandText = strSQL
+            objCmd.Parameters.Clear()
+            objCmd.Parameters.AddRange(objParams)
+
             If intMode = 1 Then
                 '前回の読込を閉じる
                 If NpgsqlDataRdr IsNot Nothing AndAlso Not NpgsqlDataRdr.IsClosed Then NpgsqlDataRdr.Close()
                 NpgsqlDataRdr = Nothing
 
-                NpgsqlCmd.Connection = NpgsqlConn
-                NpgsqlCmd.CommandText = strSQL
-                NpgsqlCmd.Parameters.Clear()
-                NpgsqlCmd.Parameters.AddRange(objParams)
-                NpgsqlDataRdr = NpgsqlCmd.ExecuteReader()
+                NpgsqlDataRdr = objCmd.ExecuteReader()
                 intRet = 0
             Else
-                NpgsqlCmd2.Connection = NpgsqlConn2
-                NpgsqlCmd2.CommandText = strSQL
-                NpgsqlCmd2.Parameters.Clear()
-                NpgsqlCmd2.Parameters.AddRange(objParams)
-                intRet = NpgsqlCmd2.ExecuteNonQuery()
+                intRet = objCmd.ExecuteNonQuery()
             End If
 
         Catch ex As Exception

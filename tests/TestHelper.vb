@@ -8,6 +8,7 @@ Imports Npgsql
 Module TestHelper
 
     Public ReadOnly strDbPort As String = If(Environment.GetEnvironmentVariable("ORCA_DB_PORT"), "55432")
+    Private ReadOnly strDbConnection As String = "Host=127.0.0.1;Port=" & strDbPort & ";Database=orca;Username=orca;Password=orca"
 
     ''' <summary>表示されたメッセージ（キャプション|本文）</summary>
     Public lstMessages As New List(Of String)
@@ -23,7 +24,7 @@ Module TestHelper
     End Function
 
     Public Sub Exec(ByVal strSQL As String)
-        Using objConn As New NpgsqlConnection("Host=127.0.0.1;Port=" & strDbPort & ";Database=orca;Username=orca;Password=orca")
+        Using objConn As New NpgsqlConnection(strDbConnection)
             objConn.Open()
             Using objCmd As New NpgsqlCommand(strSQL, objConn)
                 objCmd.ExecuteNonQuery()
@@ -32,7 +33,7 @@ Module TestHelper
     End Sub
 
     Public Function Scalar(ByVal strSQL As String) As String
-        Using objConn As New NpgsqlConnection("Host=127.0.0.1;Port=" & strDbPort & ";Database=orca;Username=orca;Password=orca")
+        Using objConn As New NpgsqlConnection(strDbConnection)
             objConn.Open()
             Using objCmd As New NpgsqlCommand(strSQL, objConn)
                 Return Convert.ToString(objCmd.ExecuteScalar())

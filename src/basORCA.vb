@@ -108,6 +108,10 @@ Module basORCA
         Dim intRet As Integer = -1
 
         Try
+            '前回の読込を閉じる（開いたままではコマンドを変更できない）
+            If NpgsqlDataRdr IsNot Nothing AndAlso Not NpgsqlDataRdr.IsClosed Then NpgsqlDataRdr.Close()
+            NpgsqlDataRdr = Nothing
+
             '検索は NpgsqlConn、更新は NpgsqlConn2 で実行する
             Dim objCmd As NpgsqlCommand = If(intMode = 1, NpgsqlCmd, NpgsqlCmd2)
             objCmd.Connection = If(intMode = 1, NpgsqlConn, NpgsqlConn2)
@@ -116,10 +120,6 @@ Module basORCA
             objCmd.Parameters.AddRange(objParams)
 
             If intMode = 1 Then
-                '前回の読込を閉じる
-                If NpgsqlDataRdr IsNot Nothing AndAlso Not NpgsqlDataRdr.IsClosed Then NpgsqlDataRdr.Close()
-                NpgsqlDataRdr = Nothing
-
                 NpgsqlDataRdr = objCmd.ExecuteReader()
                 intRet = 0
             Else

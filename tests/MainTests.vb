@@ -17,6 +17,9 @@ Public Class MainTests
                   AddWork(2, "20261203", "2", 1)
                   Dim objMain = StartMain()
 
+                  '何もない日の検索の後も検索できる
+                  Search(objMain, "20261130", "20261130")
+                  Assert.Equal(0, objMain.dgvData.Rows.Count)
                   Search(objMain, "20261201", "20261202")
                   Assert.Equal({"00002|1", "00001|3", "00001|3", "00001|1"}, GridRows(objMain, 1, 7))
 
@@ -64,6 +67,41 @@ Public Class MainTests
 
                   Assert.Equal({"2026/12/01|1", "2026/12/02|2"}, GridRows(objMain, 0, 7))
                   Assert.Equal("2", Scalar("SELECT count(*) FROM tbl_wksryact WHERE ptid=1"))
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAllForRegisteredUserDeletesShownRowsAfterConfirmation()
+        RunUI(Sub()
+                  Reset()
+                  AddPatient(1, "00001", "ア", "甲")
+                  AddWork(1, "20261201", "2", 1)
+                  AddWork(1, "20261202", "2", 1)
+                  AddWork(1, "20261202", "1", 2)
+                  AddWork(1, "20261203", "2", 1)
+                  '登録済みの起動と同じ状態で試用画面を閉じる（パスワードは作らない）
+                  queHandlers.Enqueue(Sub(f)
+                                          intUserComplet = 1
+                                          f.Close()
+                                      End Sub)
+                  Dim objMain As New frmMain
+                  objMain.Show()
+                  Application.DoEvents()
+                  Assert.True(objMain.cmdDeleteAll.Enabled)
+
+                  Search(objMain, "20261201", "20261202", "外来", "1")
+                  objMain.cmdDeleteAll.PerformClick()
+                  Search(objMain, "20261201", "20261202", "外来")
+                  queAnswers.Enqueue(DialogResult.No)
+                  objMain.cmdDeleteAll.PerformClick()
+                  Assert.Equal("4", Scalar("SELECT count(*) FROM tbl_wksryact"))
+                  queAnswers.Enqueue(DialogResult.Yes)
+                  objMain.cmdDeleteAll.PerformClick()
+
+                  Assert.Equal("20261202 1,20261203 2", Scalar("SELECT string_agg(sryymd || ' ' || nyugaikbn, ',' ORDER BY sryymd) FROM tbl_wksryact"))
+                  Assert.Equal(0, objMain.dgvData.Rows.Count)
+                  Assert.Equal({"選択削除|患者指定検索時は、全削除できません。", "削除確認|表示されているデータを全て削除しますか？",
+                                "削除確認|表示されているデータを全て削除しますか？"}, lstMessages)
               End Sub)
     End Sub
 

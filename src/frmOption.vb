@@ -4,7 +4,6 @@
 Public Class frmOption
 
     Private Sub frmOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Get_Sys()
         Me.chkPTID_Zero.Checked = (strPTID_Zero = "1")
     End Sub
 

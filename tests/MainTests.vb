@@ -80,13 +80,10 @@ Public Class MainTests
                   AddWork(1, "20261202", "1", 2)
                   AddWork(1, "20261203", "2", 1)
                   '登録済みの起動と同じ状態で試用画面を閉じる（パスワードは作らない）
-                  queHandlers.Enqueue(Sub(f)
-                                          intUserComplet = 1
-                                          f.Close()
-                                      End Sub)
-                  Dim objMain As New frmMain
-                  objMain.Show()
-                  Application.DoEvents()
+                  Dim objMain = StartMain(Sub(f)
+                                              intUserComplet = 1
+                                              f.Close()
+                                          End Sub)
                   Assert.True(objMain.cmdDeleteAll.Enabled)
 
                   Search(objMain, "20261201", "20261202", "外来", "1")

@@ -119,10 +119,10 @@ Module TestHelper
     End Sub
 
     ''' <summary>
-    ''' プログラムを利用者と同じく起動する：試用画面で「試用」を押し、メイン画面を表示する
+    ''' プログラムを利用者と同じく起動する：試用画面で「試用」を押し（objPassHandler があればそれで操作し）、メイン画面を表示する
     ''' </summary>
-    Public Function StartMain() As frmMain
-        queHandlers.Enqueue(Sub(f) DirectCast(f, frmKaniPass).cmdTrial.PerformClick())
+    Public Function StartMain(Optional ByVal objPassHandler As Action(Of Form) = Nothing) As frmMain
+        queHandlers.Enqueue(If(objPassHandler, New Action(Of Form)(Sub(f) DirectCast(f, frmKaniPass).cmdTrial.PerformClick())))
         Dim objMain As New frmMain
         objMain.Show()
         Application.DoEvents()

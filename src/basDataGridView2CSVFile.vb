@@ -50,37 +50,37 @@ Module basDataGridView2CSVFile
                 .Visible = True
             End With
 
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
-            MyReader.TextFieldType = FileIO.FieldType.Delimited
-            MyReader.SetDelimiters(",")
+            Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
+                MyReader.TextFieldType = FileIO.FieldType.Delimited
+                MyReader.SetDelimiters(",")
 
-            gyo = -1
-            retu = 0
-            With objDGV
-                .Visible = False
+                gyo = -1
+                retu = 0
+                With objDGV
+                    .Visible = False
 
-                While Not MyReader.EndOfData
+                    While Not MyReader.EndOfData
 
-                    Dim currentRow As String() = MyReader.ReadFields()
-                    intMaxCell = currentRow.Length - 1
+                        Dim currentRow As String() = MyReader.ReadFields()
+                        intMaxCell = currentRow.Length - 1
 
-                    gyo = gyo + 1
-                    .Rows.Add()
-                    For n = 0 To intMaxCell
-                        .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
-                    Next n
-                    retu = retu + 1
+                        gyo = gyo + 1
+                        .Rows.Add()
+                        For n = 0 To intMaxCell
+                            .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                        Next n
+                        retu = retu + 1
 
-                    System.Windows.Forms.Application.DoEvents()
+                        System.Windows.Forms.Application.DoEvents()
 
-                End While
+                    End While
 
-                .Visible = True
-                intRtn = retu
+                    .Visible = True
+                    intRtn = retu
 
-            End With
+                End With
 
-            MyReader.Close()
+            End Using
             '-------------------------------------------------------------------------------
         Catch ex As Exception
             objDGV.Visible = True
@@ -122,45 +122,46 @@ Module basDataGridView2CSVFile
 
             '区切り文字 , の設定
 
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
-            MyReader.TextFieldType = FileIO.FieldType.Delimited
-            MyReader.SetDelimiters(",")
+            Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
+                MyReader.TextFieldType = FileIO.FieldType.Delimited
+                MyReader.SetDelimiters(",")
 
-            gyo = -1
-            intCount = 0
-            With objDGV
-                .Visible = False
+                gyo = -1
+                intCount = 0
+                With objDGV
+                    .Visible = False
 
-                While Not MyReader.EndOfData
+                    While Not MyReader.EndOfData
 
-                    Dim currentRow As String() = MyReader.ReadFields()
+                        Dim currentRow As String() = MyReader.ReadFields()
 
-                    If flgHead <> 0 Then
-                        intMaxCell = currentRow.Length - 1
-                        If currentRow(0).Trim.Length > 0 AndAlso currentRow(1).Trim.Length > 0 Then
-                            gyo = gyo + 1
-                            .Rows.Add()
-                            For n = 0 To intMaxCell
-                                .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
-                            Next n
-                            intCount = intCount + 1
+                        If flgHead <> 0 Then
+                            intMaxCell = currentRow.Length - 1
+                            If currentRow.Length > 1 AndAlso currentRow(0).Trim.Length > 0 AndAlso currentRow(1).Trim.Length > 0 Then
+                                gyo = gyo + 1
+                                .Rows.Add()
+                                For n = 0 To intMaxCell
+                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                Next n
+                                intCount = intCount + 1
+                            End If
+                        Else
+                            flgHead = 1
                         End If
-                    Else
-                        flgHead = 1
-                    End If
-                    System.Windows.Forms.Application.DoEvents()
+                        System.Windows.Forms.Application.DoEvents()
 
-                End While
+                    End While
 
-                .Visible = True
-                intRtn = intCount
+                    .Visible = True
+                    intRtn = intCount
 
-            End With
+                End With
 
-            MyReader.Close()
+            End Using
             '-------------------------------------------------------------------------------
         Catch ex As Exception
             intRtn = 0
+            objDGV.Visible = True
         End Try
 
         Return intRtn
@@ -211,67 +212,67 @@ Module basDataGridView2CSVFile
 
             '区切り文字 , の設定
 
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
-            MyReader.TextFieldType = FileIO.FieldType.Delimited
-            MyReader.SetDelimiters(",")
+            Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
+                MyReader.TextFieldType = FileIO.FieldType.Delimited
+                MyReader.SetDelimiters(",")
 
-            gyo = -1
-            intCount = 0
-            With objDGV
-                .Visible = False
+                gyo = -1
+                intCount = 0
+                With objDGV
+                    .Visible = False
 
-                While Not MyReader.EndOfData
+                    While Not MyReader.EndOfData
 
-                    Dim currentRow As String() = MyReader.ReadFields()
-                    intMaxCell = currentRow.Length - 1
+                        Dim currentRow As String() = MyReader.ReadFields()
+                        intMaxCell = currentRow.Length - 1
 
-                    If flgHead <> 0 Then
-                        If currentRow(0).Trim.Length > 0 AndAlso currentRow(1).Trim.Length > 0 Then
-                            gyo = gyo + 1
-                            .Rows.Add()
-                            For n = 0 To intMaxCell
-                                .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
-                            Next n
-                            intCount = intCount + 1
-                        End If
-                    Else
-                        intColCount = CInt(Math.Floor((.Width / (intMaxCell + 1))))
-
-                        For n = 0 To intMaxCell
-                            .Columns.Add("column" & (n + 1).ToString, "column" & (n + 1).ToString)
-                            If blnHeader = False Then
-                                .Columns(n).HeaderText = (n + 1).ToString
-                                strHeaderTitle(n + 1) = (n + 1).ToString
-                            Else
-                                .Columns(n).HeaderText = currentRow(n)
-                                strHeaderTitle(n + 1) = currentRow(n)
+                        If flgHead <> 0 Then
+                            If currentRow.Length > 1 AndAlso currentRow(0).Trim.Length > 0 AndAlso currentRow(1).Trim.Length > 0 Then
+                                gyo = gyo + 1
+                                .Rows.Add()
+                                For n = 0 To intMaxCell
+                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                Next n
+                                intCount = intCount + 1
                             End If
-                            .Columns(n).Width = intColCount
-                            .Columns(n).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-                        Next n
-                        If blnHeader = False Then
-                            gyo = gyo + 1
-                            .Rows.Add()
+                        Else
+                            intColCount = CInt(Math.Floor((.Width / (intMaxCell + 1))))
+
                             For n = 0 To intMaxCell
-                                .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                .Columns.Add("column" & (n + 1).ToString, "column" & (n + 1).ToString)
+                                If blnHeader = False Then
+                                    .Columns(n).HeaderText = (n + 1).ToString
+                                    strHeaderTitle(n + 1) = (n + 1).ToString
+                                Else
+                                    .Columns(n).HeaderText = currentRow(n)
+                                    strHeaderTitle(n + 1) = currentRow(n)
+                                End If
+                                .Columns(n).Width = intColCount
+                                .Columns(n).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                             Next n
-                            intCount = intCount + 1
+                            If blnHeader = False Then
+                                gyo = gyo + 1
+                                .Rows.Add()
+                                For n = 0 To intMaxCell
+                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                Next n
+                                intCount = intCount + 1
+                            End If
+
+                            intHeaderCount = intMaxCell + 1
+                            flgHead = 1
                         End If
 
-                        intHeaderCount = intMaxCell + 1
-                        flgHead = 1
-                    End If
+                        System.Windows.Forms.Application.DoEvents()
 
-                    System.Windows.Forms.Application.DoEvents()
+                    End While
 
-                End While
+                    .Visible = True
+                    intRtn = intCount
 
-                .Visible = True
-                intRtn = intCount
+                End With
 
-            End With
-
-            MyReader.Close()
+            End Using
             '-------------------------------------------------------------------------------
         Catch ex As Exception
             intRtn = 0
@@ -322,67 +323,67 @@ Module basDataGridView2CSVFile
 
             '区切り文字 , の設定
 
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
-            MyReader.TextFieldType = FileIO.FieldType.Delimited
-            MyReader.SetDelimiters(",")
+            Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strWFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
+                MyReader.TextFieldType = FileIO.FieldType.Delimited
+                MyReader.SetDelimiters(",")
 
-            gyo = -1
-            intCount = 0
-            With objDGV
-                .Visible = False
+                gyo = -1
+                intCount = 0
+                With objDGV
+                    .Visible = False
 
-                While Not MyReader.EndOfData
+                    While Not MyReader.EndOfData
 
-                    Dim currentRow As String() = MyReader.ReadFields()
-                    intMaxCell = currentRow.Length - 1
+                        Dim currentRow As String() = MyReader.ReadFields()
+                        intMaxCell = currentRow.Length - 1
 
-                    If flgHead <> 0 Then
-                        If currentRow(0).Trim.Length > 0 Then
-                            gyo = gyo + 1
-                            .Rows.Add()
-                            For n = 0 To intMaxCell
-                                .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
-                            Next n
-                            intCount = intCount + 1
-                        End If
-                    Else
-                        intColCount = CInt(Math.Floor((.Width / (intMaxCell + 1))))
-
-                        For n = 0 To intMaxCell
-                            .Columns.Add("column" & (n + 1).ToString, "column" & (n + 1).ToString)
-                            If blnHeader = False Then
-                                .Columns(n).HeaderText = (n + 1).ToString
-                                strHeaderTitle(n + 1) = (n + 1).ToString
-                            Else
-                                .Columns(n).HeaderText = currentRow(n)
-                                strHeaderTitle(n + 1) = currentRow(n)
+                        If flgHead <> 0 Then
+                            If currentRow(0).Trim.Length > 0 Then
+                                gyo = gyo + 1
+                                .Rows.Add()
+                                For n = 0 To intMaxCell
+                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                Next n
+                                intCount = intCount + 1
                             End If
-                            .Columns(n).Width = intColCount
-                            .Columns(n).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-                        Next n
-                        If blnHeader = False Then
-                            gyo = gyo + 1
-                            .Rows.Add()
+                        Else
+                            intColCount = CInt(Math.Floor((.Width / (intMaxCell + 1))))
+
                             For n = 0 To intMaxCell
-                                .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                .Columns.Add("column" & (n + 1).ToString, "column" & (n + 1).ToString)
+                                If blnHeader = False Then
+                                    .Columns(n).HeaderText = (n + 1).ToString
+                                    strHeaderTitle(n + 1) = (n + 1).ToString
+                                Else
+                                    .Columns(n).HeaderText = currentRow(n)
+                                    strHeaderTitle(n + 1) = currentRow(n)
+                                End If
+                                .Columns(n).Width = intColCount
+                                .Columns(n).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                             Next n
-                            intCount = intCount + 1
+                            If blnHeader = False Then
+                                gyo = gyo + 1
+                                .Rows.Add()
+                                For n = 0 To intMaxCell
+                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                Next n
+                                intCount = intCount + 1
+                            End If
+
+                            intHeaderCount = intMaxCell + 1
+                            flgHead = 1
                         End If
 
-                        intHeaderCount = intMaxCell + 1
-                        flgHead = 1
-                    End If
+                        System.Windows.Forms.Application.DoEvents()
 
-                    System.Windows.Forms.Application.DoEvents()
+                    End While
 
-                End While
+                    .Visible = True
+                    intRtn = intCount
 
-                .Visible = True
-                intRtn = intCount
+                End With
 
-            End With
-
-            MyReader.Close()
+            End Using
             '-------------------------------------------------------------------------------
         Catch ex As Exception
             intRtn = 0
@@ -467,12 +468,12 @@ Module basDataGridView2CSVFile
                 .Columns.Add("column" & i.ToString, _
                              "column" & i.ToString)
                 If blnHead = False Then
-                    .Columns(i).HeaderText = i.ToString
+                    .Columns(i - 1).HeaderText = i.ToString
                 Else
-                    .Columns(i).HeaderText = strWData(i - 1)
+                    .Columns(i - 1).HeaderText = strWData(i - 1)
                 End If
-                .Columns(i).Width = intCellWidth
-                .Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Columns(i - 1).Width = intCellWidth
+                .Columns(i - 1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Next i
         End With
 

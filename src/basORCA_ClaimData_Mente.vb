@@ -120,7 +120,8 @@ Module basORCA_ClaimData_Mente
             NpgsqlDataRdr.Close()
 
         Catch ex As Exception
-
+            Set_KaData = -1
+            MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
         ' This sits after the Try so the cursor is restored even when loading stops on an

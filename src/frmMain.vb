@@ -19,7 +19,7 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' 行削除ボタン
+    ''' 患者削除ボタン
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
@@ -312,7 +312,7 @@ Public Class frmMain
             Me.cmdDeleteAll.Enabled = (intUserComplet = 1)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
     End Sub

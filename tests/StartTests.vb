@@ -110,6 +110,7 @@ Public Class StartTests
                   Assert.True(objMain.Visible)
                   Assert.NotEqual(Data.ConnectionState.Open, NpgsqlConn.State)
                   Assert.Equal(0, objMain.dgvData.Columns.Count)
+                  Assert.StartsWith("エラー発生|", Assert.Single(lstMessages))
               End Sub)
     End Sub
 

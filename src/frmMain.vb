@@ -103,7 +103,7 @@ Public Class frmMain
         Dim strWhereSryDay As String
         Dim strWhereSryDay2 As String
         Dim strWhereGainyu As String
-        Dim [where]() As String
+        Dim strWHERE As String
         Dim intResult As Integer
 
         If Me.dgvData.Rows.Count = 0 Then
@@ -139,9 +139,9 @@ Public Class frmMain
             strWhereGainyu = " AND nyugaikbn='1'"
         End If
 
-        [where] = {" WHERE sryymd between '", strWhereSryDay, "' And '", strWhereSryDay2, "'", strWhereGainyu}
+        strWHERE = " WHERE sryymd between '" & strWhereSryDay & "' And '" & strWhereSryDay2 & "'" & strWhereGainyu
 
-        intResult = Execute_QueryNpgSQL(strSQL & [where](0) & [where](1) & [where](2) & [where](3) & [where](4) & [where](5), 0)
+        intResult = Execute_QueryNpgSQL(strSQL & strWHERE, 0)
 
         If intResult > 0 Then
             intResult = Set_Data()

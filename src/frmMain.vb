@@ -458,7 +458,7 @@ Public Class frmMain
         Dim strZainum As String = ""
         Dim strRennum As String = ""
         Dim strHoken As String = ""
-        Dim strKanaName As String = ""
+        Dim strWhereKanjyaCode As String = ""
         Dim strName As String = ""
         Dim strPtId As String = ""
 
@@ -477,9 +477,9 @@ Public Class frmMain
                 strWhereGainyu = " AND nyugaikbn='1'"
             End If
 
-            strKanaName = ""
+            strWhereKanjyaCode = ""
             If Me.txtSCode.Text.Length > 0 Then
-                strKanaName = " AND ptnum='" & Create_OrcaKanjyaCode(Me.txtSCode.Text).Replace("'", "''") & "'"
+                strWhereKanjyaCode = " AND ptnum='" & Create_OrcaKanjyaCode(Me.txtSCode.Text).Replace("'", "''") & "'"
             End If
 
             strWhere = " WHERE tbl_tensu.yukoedymd='99999999'" & _
@@ -518,7 +518,7 @@ Public Class frmMain
             End With
 
             'データを取得
-            intResult = Execute_QueryNpgSQL(strSQL & strWhere & strWhereGainyu & strKanaName & " ORDER BY kananame,ptnum,sryymd,zainum,rennum", 1)
+            intResult = Execute_QueryNpgSQL(strSQL & strWhere & strWhereGainyu & strWhereKanjyaCode & " ORDER BY kananame,ptnum,sryymd,zainum,rennum", 1)
 
             If Not NpgsqlDataRdr Is Nothing AndAlso NpgsqlDataRdr.HasRows Then
 

@@ -44,19 +44,19 @@ Module basORCA
         Dim Ret As Integer
         Dim sFileName As String = Get_IniFileName()
 
-        Dim strDir As New System.Text.StringBuilder()
-        strDir.Capacity = 256 'バッファの長さを指定
+        Dim strBuffer As New System.Text.StringBuilder()
+        strBuffer.Capacity = 256 'バッファの長さを指定
 
-        Ret = GetPrivateProfileString(PROF_SECTION, "IPAddress", "", strDir, strDir.Capacity, sFileName)
-        strORCAIPAddress = strDir.ToString()
-        Ret = GetPrivateProfileString(PROF_SECTION, "Port", "5432", strDir, strDir.Capacity, sFileName)
-        strORCAPort = strDir.ToString()
-        Ret = GetPrivateProfileString(PROF_SECTION, "DBName", "orca", strDir, strDir.Capacity, sFileName)
-        strORCADBName = strDir.ToString()
-        Ret = GetPrivateProfileString(PROF_SECTION, "User", "orca", strDir, strDir.Capacity, sFileName)
-        strORCAUser = strDir.ToString()
-        Ret = GetPrivateProfileString(PROF_SECTION, "PassWord", "", strDir, strDir.Capacity, sFileName)
-        strORCAPassWord = strDir.ToString()
+        Ret = GetPrivateProfileString(PROF_SECTION, "IPAddress", "", strBuffer, strBuffer.Capacity, sFileName)
+        strORCAIPAddress = strBuffer.ToString()
+        Ret = GetPrivateProfileString(PROF_SECTION, "Port", "5432", strBuffer, strBuffer.Capacity, sFileName)
+        strORCAPort = strBuffer.ToString()
+        Ret = GetPrivateProfileString(PROF_SECTION, "DBName", "orca", strBuffer, strBuffer.Capacity, sFileName)
+        strORCADBName = strBuffer.ToString()
+        Ret = GetPrivateProfileString(PROF_SECTION, "User", "orca", strBuffer, strBuffer.Capacity, sFileName)
+        strORCAUser = strBuffer.ToString()
+        Ret = GetPrivateProfileString(PROF_SECTION, "PassWord", "", strBuffer, strBuffer.Capacity, sFileName)
+        strORCAPassWord = strBuffer.ToString()
         intORCAKanjyaKeta = GetPrivateProfileInt(PROF_SECTION, "KanjyaKeta", 5, sFileName)
 
         Return 0

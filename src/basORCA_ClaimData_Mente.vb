@@ -43,8 +43,8 @@ Module basORCA_ClaimData_Mente
 
         Const PROF_SECTION = "Option"
 
-        Dim strDir As New System.Text.StringBuilder()
-        strDir.Capacity = 256 'バッファの長さを指定
+        Dim strBuffer As New System.Text.StringBuilder()
+        strBuffer.Capacity = 256 'バッファの長さを指定
 
         sFileName = Application.StartupPath
         ' A start path at a drive root already ends in a backslash, so one is added only when
@@ -56,9 +56,9 @@ Module basORCA_ClaimData_Mente
         sFileName = sFileName & Get_AppExeName2() & ".ini"
 
         ' A missing file or key yields "0".
-        Ret = GetPrivateProfileString(PROF_SECTION, "PTID_Zero", "0", strDir, strDir.Capacity, sFileName)
+        Ret = GetPrivateProfileString(PROF_SECTION, "PTID_Zero", "0", strBuffer, strBuffer.Capacity, sFileName)
 
-        strPTID_Zero = strDir.ToString()
+        strPTID_Zero = strBuffer.ToString()
 
         Return 0
 

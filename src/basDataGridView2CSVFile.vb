@@ -67,7 +67,7 @@ Module basDataGridView2CSVFile
                         gyo = gyo + 1
                         .Rows.Add()
                         For n = 0 To intMaxCell
-                            .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                            .Rows(gyo).Cells(n).Value = currentRow(n)
                         Next n
                         retu = retu + 1
 
@@ -141,7 +141,7 @@ Module basDataGridView2CSVFile
                                 gyo = gyo + 1
                                 .Rows.Add()
                                 For n = 0 To intMaxCell
-                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                    .Rows(gyo).Cells(n).Value = currentRow(n)
                                 Next n
                                 intCount = intCount + 1
                             End If
@@ -231,7 +231,7 @@ Module basDataGridView2CSVFile
                                 gyo = gyo + 1
                                 .Rows.Add()
                                 For n = 0 To intMaxCell
-                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                    .Rows(gyo).Cells(n).Value = currentRow(n)
                                 Next n
                                 intCount = intCount + 1
                             End If
@@ -254,7 +254,7 @@ Module basDataGridView2CSVFile
                                 gyo = gyo + 1
                                 .Rows.Add()
                                 For n = 0 To intMaxCell
-                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                    .Rows(gyo).Cells(n).Value = currentRow(n)
                                 Next n
                                 intCount = intCount + 1
                             End If
@@ -342,7 +342,7 @@ Module basDataGridView2CSVFile
                                 gyo = gyo + 1
                                 .Rows.Add()
                                 For n = 0 To intMaxCell
-                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                    .Rows(gyo).Cells(n).Value = currentRow(n)
                                 Next n
                                 intCount = intCount + 1
                             End If
@@ -365,7 +365,7 @@ Module basDataGridView2CSVFile
                                 gyo = gyo + 1
                                 .Rows.Add()
                                 For n = 0 To intMaxCell
-                                    .Rows(gyo).Cells(n).Value = CStr(currentRow(n))
+                                    .Rows(gyo).Cells(n).Value = currentRow(n)
                                 Next n
                                 intCount = intCount + 1
                             End If

@@ -55,7 +55,7 @@ Module basDataGridView2CSVFile
                 MyReader.SetDelimiters(",")
 
                 gyo = -1
-                retu = 0
+                intCount = 0
                 With objDGV
                     .Visible = False
 
@@ -69,14 +69,14 @@ Module basDataGridView2CSVFile
                         For n = 0 To intMaxCell
                             .Rows(gyo).Cells(n).Value = currentRow(n)
                         Next n
-                        retu = retu + 1
+                        intCount = intCount + 1
 
                         System.Windows.Forms.Application.DoEvents()
 
                     End While
 
                     .Visible = True
-                    intRtn = retu
+                    intRtn = intCount
 
                 End With
 

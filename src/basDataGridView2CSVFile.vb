@@ -443,7 +443,7 @@ Module basDataGridView2CSVFile
     '機能：ＤＧＶの列を設定する関数 Set_Grid_Header
     '   
     '引数：objWDGV  DataGridView(表示先）
-    '      intWRowCount 列数
+    '      intWColCount 列数
     '      strWData() 設定データ
     '      blnHead True=設定データがある状態 False=項目No設定
     '
@@ -452,7 +452,7 @@ Module basDataGridView2CSVFile
     '備考：
     '*****************************************************************************
     Private Function Set_Grid_Header(ByVal objWDGV As DataGridView, _
-                                    ByVal intWRowCount As Integer, _
+                                    ByVal intWColCount As Integer, _
                                     ByVal strWData() As String, _
                                     ByVal blnHead As Boolean) As Integer
 
@@ -461,10 +461,10 @@ Module basDataGridView2CSVFile
         Cursor.Current = Cursors.WaitCursor
 
         Dim i As Integer
-        Dim intCellWidth As Integer = CInt(Math.Floor((objWDGV.Width / intWRowCount)))
+        Dim intCellWidth As Integer = CInt(Math.Floor((objWDGV.Width / intWColCount)))
 
         With objWDGV
-            For i = 1 To intWRowCount
+            For i = 1 To intWColCount
                 .Columns.Add("column" & i.ToString, _
                              "column" & i.ToString)
                 If blnHead = False Then
